@@ -1,0 +1,50 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents childNodeContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuViewFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents expandAllButton As System.Windows.Forms.Button
+    Friend WithEvents collapseAllButton As System.Windows.Forms.Button
+    Friend WithEvents hideEmptyVarsCheckbox As System.Windows.Forms.CheckBox
+    Friend WithEvents saveToEnvButton As System.Windows.Forms.Button
+    Friend WithEvents refreshButton As System.Windows.Forms.Button
+    Friend WithEvents mnuTop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDown As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBottom As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuStatusInquiry As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents parentNodeContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuAddLicenseFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAddPortAtHost As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeleteVariable As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents addLicenseDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents AllLicensesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LicensesInUseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents flexlmNodeContextMenu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuViewFileFlexlm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToVariableToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMGLSsys As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMGLSuser As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMGLSreg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLMsys As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLMuser As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLMreg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents installLicenseButton As System.Windows.Forms.Button
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportEnvironmentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportEnvironmentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents exportSaveDialog As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents importEnvDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents FlexNetLmdiagToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DiagnosticReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RunLmtoolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
