@@ -6,7 +6,7 @@ Imports Microsoft.Win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Both "x64" and "AMD64" are treated as 64-bit; any other value leaves arch unchanged.
         Dim procArch As String = Environment.GetEnvironmentVariable("PROCESSOR_ARCHITECTURE", EnvironmentVariableTarget.Machine)
         If procArch = "x64" Then
@@ -125,7 +125,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Form2.Close()
     End Sub
 
@@ -281,7 +281,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Form1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
         blankTooltip()
     End Sub
 
@@ -626,6 +626,174 @@ Partial Public Class Form1
             TreeView1.SelectedNode.Expand()
         Catch ex As Exception
         End Try
+    End Sub
+
+    Private Sub TreeView1_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TreeView1.NodeMouseClick
+        TreeView1.SelectedNode = e.Node
+        activeNodeText = e.Node.Text
+        activeNodeIndex = e.Node.Index
+        If e.Node.Level > 0 Then
+            activeNodeParentIndex = e.Node.Parent.Index
+            activeNodeParentName = e.Node.Parent.ToString()
+            'Up is not possible for the first entry, Down not for the last
+            mnuUp.Enabled = e.Node.PrevNode IsNot Nothing
+            mnuDown.Enabled = e.Node.NextNode IsNot Nothing
+        End If
+        If e.Button = MouseButtons.Right Then
+            'The node's Tag names its context menu
+            Dim nodeMenu As ContextMenuStrip = childNodeContextMenu
+            If e.Node.Tag = "parentNodeContextMenu" Then nodeMenu = parentNodeContextMenu
+            If e.Node.Tag = "flexlmNodeContextMenu" Then nodeMenu = flexlmNodeContextMenu
+            nodeMenu.Show(TreeView1, e.Location)
+        End If
+    End Sub
+
+    Private Sub TreeView1_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TreeView1.NodeMouseDoubleClick
+        If e.Node.Level = 0 Then Exit Sub
+        activeNodeText = e.Node.Text
+        Dim verifyIfHost As New Regex("@")
+        If verifyIfHost.IsMatch(activeNodeText) Then
+            AllLicensesToolStripMenuItem_Click(sender, e)
+        Else
+            mnuViewFile_Click(sender, e)
+        End If
+    End Sub
+
+    Private Sub hideEmptyVarsCheckbox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles hideEmptyVarsCheckbox.CheckedChanged
+        TreeView1.Nodes.Clear()
+        populateForm1All()
+    End Sub
+
+    Private Sub expandAllButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles expandAllButton.Click, ExpandAllToolStripMenuItem.Click
+        TreeView1.ExpandAll()
+    End Sub
+
+    Private Sub collapseAllButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles collapseAllButton.Click, CollapseAllToolStripMenuItem.Click
+        TreeView1.CollapseAll()
+    End Sub
+
+    Private Sub refreshButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles refreshButton.Click, RefreshToolStripMenuItem.Click
+        populateAllLicElementsFromEnv()
+        TreeView1.Nodes.Clear()
+        populateForm1All()
+    End Sub
+
+    Private Sub RenameToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RenameToolStripMenuItem.Click
+        Dim newText As String = InputBox("Rename the entry (the file itself is not renamed)", "Rename Entry", activeNodeText)
+        If newText = "" Then Exit Sub
+        Dim twoVars As Integer() = calculateBlankNodes()
+        formLicArray(twoVars(0) + twoVars(1))(activeNodeIndex) = newText
+        TreeView1.Nodes.Clear()
+        populateForm1All()
+    End Sub
+
+    Private Sub mnuMGLSsys_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMGLSsys.Click, mnuMGLSuser.Click, mnuMGLSreg.Click, mnuLMsys.Click, mnuLMuser.Click, mnuLMreg.Click
+        'The menu items stand in the order of formLicArray
+        Dim toLicElementNum As Integer = Array.IndexOf(New Object() {mnuMGLSsys, mnuMGLSuser, mnuMGLSreg, mnuLMsys, mnuLMuser, mnuLMreg}, sender)
+        Dim varToMove As String = activeNodeText
+        mnuRemove_Click(sender, e)
+        addLicEntry(toLicElementNum, varToMove)
+    End Sub
+
+    Private Sub mnuAddLicenseFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAddLicenseFile.Click
+        If addLicenseDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim twoVars As Integer() = calculateBlankNodesParent()
+        addLicEntry(twoVars(0) + twoVars(1), addLicenseDialog.FileName)
+    End Sub
+
+    Private Sub mnuAddPortAtHost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAddPortAtHost.Click
+        Dim twoVars As Integer() = calculateBlankNodesParent()
+        addLicEntry(twoVars(0) + twoVars(1), InputBox("Enter the port@host of the license server", "port@host"))
+    End Sub
+
+    Private Sub mnuDeleteVariable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeleteVariable.Click
+        Dim twoVars As Integer() = calculateBlankNodesParent()
+        Dim blank(0) As String
+        formLicArray(twoVars(0) + twoVars(1)) = blank
+        TreeView1.Nodes.Clear()
+        populateForm1All()
+    End Sub
+
+    ''' <summary>
+    ''' Adds an entry at the end of a list, or at its top; an empty entry adds nothing.
+    ''' </summary>
+    Private Sub addLicEntry(ByVal licElementNum As Integer, ByVal licEntry As String, Optional ByVal atTop As Boolean = False)
+        If licEntry = "" Then Exit Sub
+        Dim licEntries As New List(Of String)(formLicArray(licElementNum))
+        If formLicArray(licElementNum)(0) = Nothing Then licEntries.Clear()
+        If atTop Then licEntries.Insert(0, licEntry) Else licEntries.Add(licEntry)
+        formLicArray(licElementNum) = licEntries.ToArray()
+        TreeView1.Nodes.Clear()
+        populateForm1All()
+    End Sub
+
+    Private Sub mnuViewFileFlexlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewFileFlexlm.Click
+        activeNodeText = "c:\flexlm\license.dat"
+        mnuViewFile_Click(sender, e)
+    End Sub
+
+    Private Sub saveToEnvButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles saveToEnvButton.Click, SaveToolStripMenuItem.Click
+        'Without admin rights only the user variables can be written
+        For n As Integer = 0 To UBound(envLicNamesShort)
+            If isAdmin Or n = 1 Or n = 4 Then saveOneLicElementToEnv(n)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Writes one list back where populateOneLicElementFromEnv reads it; an empty list removes it.
+    ''' </summary>
+    Private Sub saveOneLicElementToEnv(ByVal licElementNum As Integer)
+        Dim licElementPaths As String = Join(formLicArray(licElementNum), ";")
+        Select Case licElementNum
+            Case 0, 3
+                Environment.SetEnvironmentVariable(envLicNamesShort(licElementNum), licElementPaths, EnvironmentVariableTarget.Machine)
+            Case 1, 4
+                Environment.SetEnvironmentVariable(envLicNamesShort(licElementNum), licElementPaths, EnvironmentVariableTarget.User)
+            Case 2, 5
+                Dim regKey As String = "Software\ValdalinGraphics\Licensing"
+                If licElementNum = 5 Then regKey = "Software\Flexlm License Manager"
+                If arch = "x64" Then regKey = regKey.Replace("Software\", "Software\Wow6432Node\")
+                If licElementPaths = "" Then
+                    Registry.LocalMachine.CreateSubKey(regKey).DeleteValue(envLicNamesShort(licElementNum), False)
+                Else
+                    Registry.LocalMachine.CreateSubKey(regKey).SetValue(envLicNamesShort(licElementNum), licElementPaths)
+                End If
+        End Select
+    End Sub
+
+    Private Sub ExportEnvironmentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportEnvironmentToolStripMenuItem.Click
+        If exportSaveDialog.ShowDialog() = DialogResult.OK Then exportEnvironment(exportSaveDialog.FileName)
+    End Sub
+
+    Public Sub exportEnvironment(ByVal exportFile As String)
+        Dim envXml As New Xml.XmlDocument
+        envXml.AppendChild(envXml.CreateElement("LicenseEnvironment"))
+        For n As Integer = 0 To UBound(envLicNamesLong)
+            Dim licElement As Xml.XmlElement = envXml.CreateElement("Variable")
+            licElement.SetAttribute("name", envLicNamesLong(n))
+            licElement.SetAttribute("value", Join(formLicArray(n), ";"))
+            envXml.DocumentElement.AppendChild(licElement)
+        Next
+        envXml.Save(exportFile)
+    End Sub
+
+    Private Sub ImportEnvironmentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportEnvironmentToolStripMenuItem.Click
+        If importEnvDialog.ShowDialog() = DialogResult.OK Then importEnvironment(importEnvDialog.FileName)
+    End Sub
+
+    Public Sub importEnvironment(ByVal importFile As String)
+        Dim envXml As New Xml.XmlDocument
+        envXml.Load(importFile)
+        For Each licElement As Xml.XmlElement In envXml.DocumentElement.ChildNodes
+            Dim n As Integer = Array.IndexOf(envLicNamesLong, licElement.GetAttribute("name"))
+            If n >= 0 Then formLicArray(n) = Split(licElement.GetAttribute("value"), ";")
+        Next
+        TreeView1.Nodes.Clear()
+        populateForm1All()
+    End Sub
+
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        Me.Close()
     End Sub
 
 End Class

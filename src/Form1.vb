@@ -18,7 +18,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Also typed as Object, for the same reason as arch.
     ''' </summary>
-    Private form1Title
+    Public form1Title
     Public rootDir As String
     Public MLUv1Dir As String 'directory of MLUv1.xml file
     Public MLUv1Loc As String 'full location (path and filename) of MLUv1.xml location
@@ -42,20 +42,21 @@ Partial Public Class Form1
     Public activeNodeParentName As String
 
     'tooltip creator - for checkbox
-    Private toolTip1 As ToolTip
+    Private toolTip1 As New ToolTip
     'tooltip creator - for install licData
-    Private toolTipInstallLicTreeview As ToolTip
+    Private toolTipInstallLicTreeview As New ToolTip
+    'node under the mouse in the treeview
+    Private TreeNodeVar As TreeNode
 
     'creates array to populate TreeView
-    Public formLicArray()() As String
+    Public formLicArray(5)() As String
 
     'creates array for app to read and create Environ.
-    Public envLicNamesShort As String()
+    Public envLicNamesShort(5) As String
     ''' <summary>
-    ''' Nothing until assigned, like envLicNamesShort, so reading Length or an element before both
-    ''' arrays are filled throws.
+    ''' Six empty names, like envLicNamesShort, until populateLicHeadingNames fills both arrays.
     ''' </summary>
-    Public envLicNamesLong() As String
+    Public envLicNamesLong(5) As String
 
     'other global variables
     Public defaultFlexNetExists As Boolean
