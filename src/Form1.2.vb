@@ -696,14 +696,19 @@ Partial Public Class Form1
     End Sub
 
     Private Sub mnuAddLicenseFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAddLicenseFile.Click
-        If addLicenseDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
-        Dim twoVars As Integer() = calculateBlankNodesParent()
-        addLicEntry(twoVars(0) + twoVars(1), addLicenseDialog.FileName)
+        If addLicenseDialog.ShowDialog() = DialogResult.OK Then addToActiveList(addLicenseDialog.FileName)
     End Sub
 
     Private Sub mnuAddPortAtHost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAddPortAtHost.Click
+        addToActiveList(InputBox("Enter the port@host of the license server", "port@host"))
+    End Sub
+
+    ''' <summary>
+    ''' Adds an entry at the end of the list whose parent node was clicked.
+    ''' </summary>
+    Public Sub addToActiveList(ByVal licEntry As String)
         Dim twoVars As Integer() = calculateBlankNodesParent()
-        addLicEntry(twoVars(0) + twoVars(1), InputBox("Enter the port@host of the license server", "port@host"))
+        addLicEntry(twoVars(0) + twoVars(1), licEntry)
     End Sub
 
     Private Sub mnuDeleteVariable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeleteVariable.Click
