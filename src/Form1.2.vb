@@ -733,8 +733,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub mnuViewFileFlexlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewFileFlexlm.Click
-        activeNodeText = "c:\flexlm\license.dat"
-        mnuViewFile_Click(sender, e)
+        openInNotepad("c:\flexlm\license.dat")
     End Sub
 
     Private Sub saveToEnvButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles saveToEnvButton.Click, SaveToolStripMenuItem.Click
