@@ -1,6 +1,3 @@
-Imports System.Text.RegularExpressions
-Imports System.IO
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

@@ -1,5 +1,3 @@
-Imports System.Xml
-
 Public Class Form2
     'True once the license agreement was shown and accepted in this session
     Public EULAdisplayed As Boolean

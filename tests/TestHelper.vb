@@ -1,7 +1,3 @@
-Imports System.Reflection
-Imports System.Security.Principal
-Imports Microsoft.Win32
-
 ''' <summary>
 ''' Starts the program as My.Application does, answers the dialogs it opens, and keeps the
 ''' registry values that the tests set.

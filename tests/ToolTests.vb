@@ -1,7 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Security.Principal
-
 Public Class ToolTests
     Private Const TwoFeatures As String = "FEATURE featA mgcld 1.0 31-dec-2030 5 SIGN=1" & vbLf & "FEATURE featB mgcld 2.0 1-jan-2020 2 SIGN=2" & vbLf
 

@@ -1,5 +1,3 @@
-Imports Microsoft.Win32
-
 Public Class TreeTests
     Private Const RegList As String = "/tmp/a.lic;/tmp/b.lic;1717@localhost"
 
