@@ -402,12 +402,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub mnuViewFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewFile.Click
-        Dim parentFile As String = activeNodeText
-        Try
-            System.Diagnostics.Process.Start("notepad.exe", parentFile)
-        Catch ex As Exception
-            MsgBox("Can't find notepad.exe in the PATH!", MsgBoxStyle.OkOnly, "Notepad")
-        End Try
+        openInNotepad(activeNodeText)
     End Sub
 
     ''' <summary>

@@ -99,7 +99,7 @@ Partial Public Class Form1
 
     Private Sub openInNotepad(ByVal fileToOpen As String)
         Try
-            System.Diagnostics.Process.Start("notepad.exe", fileToOpen)
+            System.Diagnostics.Process.Start("notepad.exe", """" & fileToOpen & """")
         Catch ex As Exception
             MsgBox("Can't find notepad.exe in the PATH!", MsgBoxStyle.OkOnly, "Notepad")
         End Try

@@ -48,6 +48,29 @@ Module TestHelper
         Return nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray()
     End Function
 
+    ''' <summary>
+    ''' Puts a notepad.exe first in PATH that copies the file it is given; the returned function waits
+    ''' for that copy, reads it and puts PATH back.
+    ''' </summary>
+    Function WatchNotepad() As Func(Of String)
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "notepadWatch")
+        Dim seen As String = Path.Combine(folder, "seen")
+        Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Directory.CreateDirectory(folder)
+        File.Delete(seen)
+        File.WriteAllText(Path.Combine(folder, "notepad.exe"), "#!/bin/sh" & vbLf & "cat ""$@"" > " & seen & ".part; mv " & seen & ".part " & seen & vbLf)
+        Process.Start("chmod", "+x " & folder & "/notepad.exe").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", folder & ":" & oldPath)
+        Return Function()
+                   Environment.SetEnvironmentVariable("PATH", oldPath)
+                   For wait As Integer = 1 To 50
+                       If File.Exists(seen) Then Return File.ReadAllText(seen)
+                       Threading.Thread.Sleep(100)
+                   Next
+                   Return Nothing
+               End Function
+    End Function
+
     ''' <summary>Clicks a node with the mouse button, as TreeView does.</summary>
     Sub ClickNode(ByVal form As Form1, ByVal node As TreeNode, Optional ByVal button As MouseButtons = MouseButtons.Left, Optional ByVal clicks As Integer = 1)
         Dim onEvent As String = If(clicks = 2, "OnNodeMouseDoubleClick", "OnNodeMouseClick")

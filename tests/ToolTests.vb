@@ -51,7 +51,9 @@ Public Class ToolTests
         Dim form = StartProgram(Nothing, Nothing)
         Try
             Assert.Equal({"c:\flexlm\license.dat (DOES exist)"}, NodeTexts(form.TreeView1.Nodes))
+            Dim notepadFile = WatchNotepad()
             form.mnuViewFileFlexlm.PerformClick()
+            Assert.Equal(TwoFeatures, notepadFile())
             form.DiagnoselmdiagToolStripMenuItem.PerformClick()
             Assert.Contains("This license has expired.", Messages.Single())
         Finally

@@ -25,11 +25,15 @@ Public Class TreeTests
 
     <Fact>
     Sub DoubleClickRunsTheStatusInquiryOnAPortAtHostAndOpensAFile()
-        Dim form = StartProgram(RegList, Nothing)
+        Dim spacedFile As String = Path.Combine(Path.GetTempPath(), "my lic.lic")
+        File.WriteAllText(spacedFile, "FEATURE f")
+        Dim form = StartProgram(spacedFile & ";1717@localhost", Nothing)
         Try
-            ClickNode(form, form.TreeView1.Nodes(0).Nodes(2), MouseButtons.Left, 2)
-            ClickNode(form, form.TreeView1.Nodes(0).Nodes(0), MouseButtons.Left, 2)
+            ClickNode(form, form.TreeView1.Nodes(0).Nodes(1), MouseButtons.Left, 2)
             Assert.Contains("Cannot connect to license server system at 1717@localhost", Messages.Single())
+            Dim notepadFile = WatchNotepad()
+            ClickNode(form, form.TreeView1.Nodes(0).Nodes(0), MouseButtons.Left, 2)
+            Assert.Equal("FEATURE f", notepadFile())
         Finally
             EndProgram()
         End Try
