@@ -143,8 +143,8 @@ Partial Public Class Form1
         For n As Integer = 0 To UBound(envLicNamesShort)
             ' An unset variable or missing registry value splits into a single empty element, so
             ' element 0 compared to Nothing marks an entry as empty. Example: "a.lic;1717@srv"
-            ' gives two entries.
-            formLicArray(n) = Split(populateOneLicElementFromEnv(n), ";")
+            ' gives two entries. Leading ";" are dropped first, so ";a.lic" gives one entry.
+            formLicArray(n) = Split((populateOneLicElementFromEnv(n) & "").TrimStart(";"c), ";")
         Next
     End Sub
 
@@ -773,7 +773,11 @@ Partial Public Class Form1
             licElement.SetAttribute("value", Join(formLicArray(n), ";"))
             envXml.DocumentElement.AppendChild(licElement)
         Next
-        envXml.Save(exportFile)
+        Try
+            envXml.Save(exportFile)
+        Catch ex As Exception
+            MsgBox("Can't write " & exportFile, MsgBoxStyle.OkOnly, "Export Environment")
+        End Try
     End Sub
 
     Private Sub ImportEnvironmentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportEnvironmentToolStripMenuItem.Click
@@ -785,7 +789,7 @@ Partial Public Class Form1
         envXml.Load(importFile)
         For Each licElement As Xml.XmlElement In envXml.DocumentElement.ChildNodes
             Dim n As Integer = Array.IndexOf(envLicNamesLong, licElement.GetAttribute("name"))
-            If n >= 0 Then formLicArray(n) = Split(licElement.GetAttribute("value"), ";")
+            If n >= 0 Then formLicArray(n) = Split(licElement.GetAttribute("value").TrimStart(";"c), ";")
         Next
         TreeView1.Nodes.Clear()
         populateForm1All()

@@ -124,8 +124,8 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Writes one file for each HOSTID= of the FEATURE/INCREMENT entries, named
-    ''' name_hostid.ext beside the license file, and says which files it wrote. Every other line,
-    ''' and every entry without HOSTID=, goes into each file.
+    ''' name_hostid.ext beside the license file, and says which files it wrote and which one it
+    ''' could not write. Every other line, and every entry without HOSTID=, goes into each file.
     ''' </summary>
     Public Function separateLicenseFileByHostID(ByVal licFile As String) As String
         Dim featureHostId As New Regex("^\s*(FEATURE|INCREMENT)\s[\s\S]*?\bHOSTID=""?([^\s""\\]+)", RegexOptions.IgnoreCase)
@@ -155,7 +155,11 @@ Partial Public Class Form1
                 Dim entryHostId As String = featureHostId.Match(licEntry).Groups(2).Value
                 If entryHostId = "" Or entryHostId = hostId Then hostText.Append(licEntry)
             Next
-            File.WriteAllText(hostFile, hostText.ToString())
+            Try
+                File.WriteAllText(hostFile, hostText.ToString())
+            Catch ex As Exception
+                Return separateLicenseFileByHostID & vbCrLf & "Can't write " & hostFile
+            End Try
             separateLicenseFileByHostID &= vbCrLf & hostFile
         Next
     End Function
@@ -226,7 +230,12 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub copyFileToFolder(ByVal sourceFile As String, ByVal destFolder As String)
         Dim destFile As String = destFolder & "\" & sourceFile.Split("\"c, "/"c).Last()
-        File.Copy(sourceFile, destFile, True)
+        Try
+            File.Copy(sourceFile, destFile, True)
+        Catch ex As Exception
+            MsgBox("Can't copy " & sourceFile & " to " & destFolder, MsgBoxStyle.OkOnly, "Update File")
+            Exit Sub
+        End Try
         MsgBox("Copied to " & destFile, MsgBoxStyle.OkOnly, "Update File")
     End Sub
 

@@ -24,6 +24,8 @@ Public Class SoftwareTests
             form.copyFileToFolder(form.MLUv1Dir & "\Files\MGLS\older\mgls.dll", folder)
             Assert.Contains("older FlexNet version", File.ReadAllText(Path.Combine(folder, "mgls.dll")))
             Assert.Equal("Copied to " & folder & "\mgls.dll", Messages.Single())
+            form.copyFileToFolder(form.MLUv1Dir & "\Files\mgc.pkginfo", folder & "/missing")
+            Assert.Equal("Can't copy " & form.MLUv1Dir & "\Files\mgc.pkginfo to " & folder & "/missing", Messages(1))
         Finally
             Directory.Delete(folder, True)
             EndProgram()

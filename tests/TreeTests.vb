@@ -72,6 +72,9 @@ Public Class TreeTests
             SetRegistry(LmKey, "LM_LICENSE_FILE", "27000@lm")
             form.refreshButton.PerformClick()
             Assert.Equal({"27000@lm"}, NodeTexts(form.TreeView1.Nodes(1).Nodes))
+            SetRegistry(MglsKey, "MGLS_LICENSE_FILE", ";/tmp/a.lic;1717@srv")
+            form.refreshButton.PerformClick()
+            Assert.Equal({"/tmp/a.lic", "1717@srv"}, NodeTexts(form.TreeView1.Nodes(0).Nodes))
         Finally
             EndProgram()
         End Try
@@ -195,6 +198,11 @@ Public Class TreeTests
             Assert.Equal(Split(RegList, ";"), form.formLicArray(2))
             Assert.Equal({"27000@lm"}, form.formLicArray(5))
             Assert.Equal(2, form.TreeView1.Nodes.Count)
+            File.WriteAllText(exportFile, "<LicenseEnvironment><Variable name=""LM_LICENSE_FILE - Registry Entry"" value="";27001@lm"" /></LicenseEnvironment>")
+            form.importEnvironment(exportFile)
+            Assert.Equal({"27001@lm"}, form.formLicArray(5))
+            form.exportEnvironment(exportFile & "/missing/LicEnv")
+            Assert.Equal("Can't write " & exportFile & "/missing/LicEnv", Messages.Single())
         Finally
             File.Delete(exportFile)
             EndProgram()
