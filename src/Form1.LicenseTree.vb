@@ -253,8 +253,8 @@ Partial Public Class Form1
         If isAdmin = False Then
             ' The integer is matched as text. For indexes 0 to 5 this flags the system and
             ' registry entries, leaving only the user variables 1 and 4.
-            Dim userVars As New Regex("(0|2|3|5)")
-            If userVars.IsMatch(licElementNum) Then parentNode.ForeColor = Color.Red
+            Dim adminOnlyVars As New Regex("(0|2|3|5)")
+            If adminOnlyVars.IsMatch(licElementNum) Then parentNode.ForeColor = Color.Red
         Else
             'change node color if settings are being ignored
             If formLicArray(licElementNum)(0) <> Nothing And (licElementNum = 0 Or licElementNum = 3) Then
@@ -301,13 +301,13 @@ Partial Public Class Form1
 
         ' Only reacts when the hovered node changes, so the tooltip is not reset on every mouse
         ' move.
-        If tvn Is TreeNodeVar Then
+        If tvn Is hoveredNode Then
             Exit Sub
         Else
-            TreeNodeVar = tvn
+            hoveredNode = tvn
         End If
 
-        Dim regExString As New Regex("@")
+        Dim verifyIfHost As New Regex("@")
         toolTip1.Active = True
         'If tooltip already exists reset the activity parameters
         blankTooltip()
@@ -317,13 +317,13 @@ Partial Public Class Form1
             If tvn.Level > 0 Then
 
                 ' Reset the tooltip if it is doing a different node
-                If TreeNodeVar Is Nothing Then
+                If hoveredNode Is Nothing Then
                     toolTip1.SetToolTip(Me.TreeView1, "")
                     Exit Sub
                 End If
 
                 ' Check for nodes that are file entries and whether the file exists 
-                If tvn.Text <> Nothing And Not (File.Exists(tvn.Text)) And Not regExString.IsMatch(tvn.Text) Then
+                If tvn.Text <> Nothing And Not (File.Exists(tvn.Text)) And Not verifyIfHost.IsMatch(tvn.Text) Then
                     toolTip1.AutoPopDelay = 5000
                     toolTip1.InitialDelay = 1
                     toolTip1.ReshowDelay = 500
@@ -336,7 +336,7 @@ Partial Public Class Form1
                     toolTip1.ReshowDelay = 1500
                     toolTipInstallLicTreeview.Active = False
                     toolTip1.SetToolTip(Me.TreeView1, "Double-click to view file. Right-click for other options")
-                ElseIf regExString.IsMatch(tvn.Text) Then
+                ElseIf verifyIfHost.IsMatch(tvn.Text) Then
                     toolTip1.AutoPopDelay = 5000
                     toolTip1.InitialDelay = 1500
                     toolTip1.ReshowDelay = 1500
@@ -358,9 +358,9 @@ Partial Public Class Form1
                 toolTip1.SetToolTip(Me.TreeView1, "Right-click for available options")
                 'Warn non-admins if the variable they are attempting to change requires admin permissions to access
                 If isAdmin = False Then
-                    Dim userVars As New Regex("(0|2|3|5)")
+                    Dim adminOnlyVars As New Regex("(0|2|3|5)")
                     For z = 0 To 5
-                        If envLicNamesLong(z) = tvn.Text And userVars.IsMatch(z) Then
+                        If envLicNamesLong(z) = tvn.Text And adminOnlyVars.IsMatch(z) Then
                             toolTipInstallLicTreeview.Active = False
                             toolTip1.InitialDelay = 500
                             toolTip1.ReshowDelay = 500

@@ -46,7 +46,7 @@ Partial Public Class Form1
     'tooltip creator - for install licData
     Private toolTipInstallLicTreeview As New ToolTip
     'node under the mouse in the treeview
-    Private TreeNodeVar As TreeNode
+    Private hoveredNode As TreeNode
 
     'creates array to populate TreeView
     Public formLicArray(5)() As String
