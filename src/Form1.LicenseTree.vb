@@ -552,7 +552,6 @@ Partial Public Class Form1
     Private Sub mnuRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRemove.Click
         Dim nodeOfEnvVar As Integer
         Dim nodesBlank As Integer
-        Dim varToMove As String = ""
         Dim twoVars As Integer()
         twoVars = calculateBlankNodes()
         nodeOfEnvVar = twoVars(0)
@@ -563,7 +562,6 @@ Partial Public Class Form1
             Dim blank(1) As String
             formLicArray(nodeOfEnvVar + nodesBlank) = blank
         Else
-            varToMove = formLicArray(nodeOfEnvVar + nodesBlank)(activeNodeIndex)
             ' Shifts later entries up over the removed one, then the ReDim drops the
             ' now-duplicated last slot. Example: ["a","b","c"] removing index 1 gives
             ' ["a","c","c"], then ["a","c"].
